@@ -88,7 +88,7 @@ Public Class MainAutoRun
             proc.Verb = "runas"
         End If
         proc.FileName = DirectoryString & "\install_VCX.exe"
-        proc.Arguments = DirectoryString & """VCProX.ocx""  ""/i:Sample User / Sample Company|LICENSE_KEY_PLACEHOLDER""  /q"
+        proc.Arguments = DirectoryString & """\VCProX.ocx""  ""/i:Sample User / Sample Company|LICENSE_KEY_PLACEHOLDER""  /q"
 
 
         proc.WindowStyle = ProcessWindowStyle.Normal

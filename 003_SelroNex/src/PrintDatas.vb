@@ -9,8 +9,8 @@ Public Class PrintDatas
         Else
             ' Times are fixed so the range runs from the first day's start to the last day's final
             ' second.
-            FromprintDate = CDate(Format(PrintFrom.Value, "dd-MM-yyyy 00:00:00"))
-            ToprintDate = CDate(Format(PrintTo.Value, "dd-MM-yyyy 23:59:59"))
+            FromprintDate = PrintFrom.Value.Date
+            ToprintDate = PrintTo.Value.Date.Add(New TimeSpan(23, 59, 59))
         End If
     End Sub
 
