@@ -106,7 +106,7 @@ Public Class Licenses
 
 
             ' The key is written before the restart so the next start reads the new licence.
-            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\SOLTANOR\Registration", "LIC", LicentieSleutel)
+            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\HWC\Registration", "LIC", LicentieSleutel)
             Me.Close()
             MsgBox("Het programma is succesvol opgewaardeerd en wordt opnieuw opgestart.", , "Mededeling")
             UpgradeDone = True
