@@ -617,63 +617,347 @@ Public Class Main
 #End Region
 
 #Region "Toolbar and tabs"
-    ' Issue 5: the toolbar buttons and the tab jobs. Handlers below are placeholders.
+    ' The data files of a backup, in StApp's order, with ClientGroups.dat as the eleventh part.
+    Private ReadOnly BackupBestanden As String() = {"Index.dat", "IOIndex.dat", "Configuration.dat", "DataFile.dat", _
+        "PCFile.dat", "Users.dat", "UPol.dat", "IODataFile.dat", "CamDataFile.dat", "Log.dat", "ClientGroups.dat"}
+    Private ReadOnly Scheider As Byte() = {&HFF, &HFE, &HFF, &HFE}
+    ' The backup parts of RestorePattern(1..9): Configuration, PCFile, ClientGroups, DataFile and
+    ' Index, IODataFile and IOIndex, Users, UPol, CamDataFile, Log.
+    Private ReadOnly HerstelDelen As Integer()() = {New Integer() {2}, New Integer() {4}, New Integer() {10}, _
+        New Integer() {3, 0}, New Integer() {7, 1}, New Integer() {5}, New Integer() {6}, New Integer() {8}, New Integer() {9}}
+    Private IOTonen As Boolean          'De IO-vakken worden uit IOkaartBuffer gevuld
+    Private LogFilter As RadioButton    'Het gekozen CheckDays-filter
+    Private PrintRij As Integer         'Volgende logregel om af te drukken
 
+    ''' <summary>
+    ''' Joins the data files of DataDir with the separator FF FE FF FE into Backup_ddMMyy[_N].bck,
+    ''' in DataDir (SaveDefault) or where the save dialog points.
+    ''' </summary>
     Public Function Backup(ByVal SaveDefault As Boolean, ByVal Melding As Boolean) As Boolean
+        Dim Bytes As New List(Of Byte)
+        For i As Integer = 0 To BackupBestanden.Length - 1
+            If i > 0 Then Bytes.AddRange(Scheider)
+            If File.Exists(DataDir & BackupBestanden(i)) Then Bytes.AddRange(File.ReadAllBytes(DataDir & BackupBestanden(i)))
+        Next
+        Dim Naam As String = "Backup_" & Format(Date.Now, "ddMMyy")
+        Dim bakNum As Integer = 1
+        If File.Exists(DataDir & Naam & ".bck") Then
+            Do While File.Exists(DataDir & Naam & "_" & Trim(Str(bakNum)) & ".bck")
+                bakNum += 1
+            Loop
+            Naam = Naam & "_" & Trim(Str(bakNum))
+        End If
+        Dim Bestand As String = DataDir & Naam & ".bck"
+        If Not SaveDefault Then
+            SaveFileDialog1.InitialDirectory = DataDir.TrimEnd("\"c)
+            SaveFileDialog1.Filter = "bck files (*.bck)|*.bck|All files (*.*)|*.*"
+            SaveFileDialog1.FileName = Naam & ".bck"
+            If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Return False
+            Bestand = SaveFileDialog1.FileName
+        End If
+        File.WriteAllBytes(Bestand, Bytes.ToArray())
+        AddLog("Backup gemaakt: " & Bestand, "N.V.T.", CurrentUser)
+        If Melding Then MsgBox("De backup is opgeslagen in:" & vbNewLine & Bestand, , "Mededeling")
+        Return True
     End Function
 
+    ''' <summary>
+    ''' The parts of a backup, split at each separator.
+    ''' </summary>
+    Friend Function BackupDelen(ByVal Bytes As Byte()) As List(Of Byte())
+        Dim Delen As New List(Of Byte())
+        Dim Begin As Integer = 0, i As Integer = 0
+        Do While i <= Bytes.Length - Scheider.Length
+            If Bytes(i) = Scheider(0) AndAlso Bytes(i + 1) = Scheider(1) AndAlso Bytes(i + 2) = Scheider(2) AndAlso Bytes(i + 3) = Scheider(3) Then
+                Delen.Add(Bytes.Skip(Begin).Take(i - Begin).ToArray())
+                i += Scheider.Length
+                Begin = i
+            Else
+                i += 1
+            End If
+        Loop
+        Delen.Add(Bytes.Skip(Begin).ToArray())
+        Return Delen
+    End Function
+
+    ''' <summary>
+    ''' Sends the groups, as ClientGroups.SaveGroups wrote them, to IP:Poort or, with AllClients, to
+    ''' every client that is not GSM and has an address and a data port.
+    ''' </summary>
     Public Sub SendGroups(ByVal IP As String, ByVal Poort As Integer, ByVal AllClients As Boolean)
+        If Not File.Exists(DataDir & "ClientGroups.dat") Then Exit Sub
+        Dim Bytes As Byte() = System.Text.Encoding.UTF8.GetBytes(File.ReadAllText(DataDir & "ClientGroups.dat"))
+        If Not AllClients Then
+            SendBytes(IP, Poort, Bytes)
+            Exit Sub
+        End If
+        For Row As Integer = 0 To PCConfig.RowCount - 1
+            If CStr(PCConfig("PCIP", Row).Value) <> "" And CStr(PCConfig("PCData", Row).Value) <> "" And CStr(PCConfig("ModeSelect", Row).Value) <> "GSM" Then
+                SendBytes(PCConfig("PCIP", Row).Value, Val(PCConfig("PCData", Row).Value), Bytes)
+            End If
+        Next
+    End Sub
+
+    Private Sub SendBytes(ByVal IP As String, ByVal Poort As Integer, ByVal Bytes As Byte())
+        Try
+            Using Client As New System.Net.Sockets.TcpClient
+                If Not Client.BeginConnect(IP, Poort, Nothing, Nothing).AsyncWaitHandle.WaitOne(ConnectTimeout) OrElse Not Client.Connected Then
+                    Throw New TimeoutException()
+                End If
+                Client.GetStream().Write(Bytes, 0, Bytes.Length)
+            End Using
+        Catch ex As Exception
+            AddLog("Clientgroepen niet verzonden naar " & IP & ":" & Poort, "N.V.T.", CurrentUser)
+        End Try
     End Sub
 
     Private Sub InfoStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InfoStripButton.Click
+        If IsLocked(sender) Then Exit Sub
+        MsgBox(My.Application.Info.Title & vbNewLine & "Versie " & My.Application.Info.Version.ToString, , "Info")
     End Sub
 
-    Private Sub LicenseStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LicenseStripButton.Click
-    End Sub
-
-    Private Sub UpgradeStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpgradeStripButton.Click
+    Private Sub LicenseStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LicenseStripButton.Click, UpgradeStripButton.Click
+        If IsLocked(sender) Then Exit Sub
+        Using Licentie As New Licenses
+            If sender Is UpgradeStripButton Then Licentie.ActiveControl = Licentie.UpgradeTextBox
+            Licentie.ShowDialog()
+        End Using
     End Sub
 
     Private Sub UserGroups_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserGroups.Click
+        If IsLocked(sender) Then Exit Sub
+        ' Not modal: closing only hides UserPolicies (it is kept for CheckPolicy).
+        UserPolicies.Show()
+        UserPolicies.Activate()
     End Sub
 
     Private Sub DestinationDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DestinationDir.Click
+        If IsLocked(sender) Then Exit Sub
+        Using Map As New DataDirectory
+            Map.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BackupButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackupButton.Click
+        If IsLocked(sender) Then Exit Sub
+        Backup(False, False)
     End Sub
 
+    ''' <summary>
+    ''' Offers the parts that the chosen backup holds, writes the ticked ones back into DataDir and
+    ''' reloads the data from there.
+    ''' </summary>
     Private Sub RestoreButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestoreButton.Click
+        If IsLocked(sender) Then Exit Sub
+        OpenFileDialog1.InitialDirectory = DataDir.TrimEnd("\"c)
+        OpenFileDialog1.Filter = "bck files (*.bck)|*.bck|All files (*.*)|*.*"
+        OpenFileDialog1.FileName = ""
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Delen As List(Of Byte()) = BackupDelen(File.ReadAllBytes(OpenFileDialog1.FileName))
+        For p As Integer = 1 To 9
+            RestorePattern(p) = HerstelDelen(p - 1).Any(Function(d) d < Delen.Count AndAlso Delen(d).Length > 0)
+        Next
+        Using Keuze As New RestoreConfig
+            Keuze.ShowDialog()
+            ' RestoreConfig ends by hiding itself, after which Mono leaves Main disabled.
+            Me.Enabled = True
+            If CStr(Keuze.Tag) = "NoRestore" Then Exit Sub
+            Dim Vinkjes As CheckBox() = {Keuze.ConfigCheck, Keuze.ClientCheck, Keuze.ClientGroupCheck, Keuze.LocatieCheck, _
+                Keuze.IOCheck, Keuze.UserCheck, Keuze.PolCheck, Keuze.CamCheck, Keuze.LogCheck}
+            For p As Integer = 0 To 8
+                If Not Vinkjes(p).Checked Then Continue For
+                For Each d As Integer In HerstelDelen(p)
+                    If d < Delen.Count Then File.WriteAllBytes(DataDir & BackupBestanden(d), Delen(d))
+                Next
+            Next
+            If Keuze.ConfigCheck.Checked Then
+                Dim Config As String() = File.ReadAllLines(DataDir & "Configuration.dat")
+                LastUser = Config(0)
+                DataServerPort.Text = Config(1)
+            End If
+        End Using
+        LoadData()
+        LoadPolicies()
+        CheckPolicy()
+        FilterLog()
+        AddLog("Backup hersteld: " & OpenFileDialog1.FileName, "N.V.T.", CurrentUser)
     End Sub
 
     Private Sub ClientGroupButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClientGroupButton.Click
+        If IsLocked(sender) Then Exit Sub
+        Using Groepen As New ClientGroups
+            Groepen.ShowDialog()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Shows the alarm text of the chosen input and the name of the chosen output of the selected
+    ''' IO card (IOkaartBuffer(card, nr, 0) and (card, nr, 1)).
+    ''' </summary>
+    Private Sub IOGrid_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles IOGrid.CurrentCellChanged, InputNr.SelectedIndexChanged, OutputNr.SelectedIndexChanged
+        If IOGrid.CurrentCell Is Nothing OrElse IOTonen Then Exit Sub
+        IOTonen = True
+        If InputNr.SelectedIndex < 0 Then InputNr.SelectedIndex = 0
+        If OutputNr.SelectedIndex < 0 Then OutputNr.SelectedIndex = 0
+        InputAlarmText.Text = IOkaartBuffer(IOGrid.CurrentCell.RowIndex, Val(InputNr.Text), 0)
+        OutputName.Text = IOkaartBuffer(IOGrid.CurrentCell.RowIndex, Val(OutputNr.Text), 1)
+        IOTonen = False
+    End Sub
+
+    Private Sub IOText_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles InputAlarmText.TextChanged, OutputName.TextChanged
+        If IOTonen OrElse IOGrid.CurrentCell Is Nothing Then Exit Sub
+        Dim Rij As Integer = IOGrid.CurrentCell.RowIndex
+        If sender Is InputAlarmText Then
+            IOkaartBuffer(Rij, Val(InputNr.Text), 0) = InputAlarmText.Text
+        Else
+            IOkaartBuffer(Rij, Val(OutputNr.Text), 1) = OutputName.Text
+        End If
+        ' A new IOID marks the card changed through IOGrid_CellValueChanged.
+        IOGrid("IOID", Rij).Value = Trim(Str(Date.Now.ToFileTime))
     End Sub
 
     Private Sub AlarmPCButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AlarmPCButton.Click
+        If IOGrid.CurrentCell Is Nothing Then Exit Sub
+        Using Keuze As New SetAlarmPC
+            Keuze.ShowDialog()
+        End Using
     End Sub
 
     Private Sub ExplorerButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExplorerButton.Click
+        If IOGrid.CurrentCell Is Nothing Then Exit Sub
+        Dim Adres As String = CStr(IOGrid("IOAddress", IOGrid.CurrentCell.RowIndex).Value)
+        If Adres = "" Then Exit Sub
+        If Not Adres.Contains("://") Then Adres = "http://" & Adres
+        Dim Browser As New IExplorer
+        Browser.Label1.Text = "Webadres: " & Adres
+        Browser.Show()
+        Browser.Explore.Navigate(Adres)
     End Sub
 
     Private Sub CamGrid_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles CamGrid.CellDoubleClick
+        If e.RowIndex < 0 OrElse CStr(CamGrid("CamAddress", e.RowIndex).Value) = "" Then Exit Sub
+        Dim Scherm As New Video
+        Scherm.CamNaam.Text = CStr(CamGrid("CamName", e.RowIndex).Value)
+        Scherm.AxisScreen.MediaURL = CStr(CamGrid("CamAddress", e.RowIndex).Value)
+        Scherm.StartPosition = FormStartPosition.Manual
+        Scherm.Location = Cursor.Position
+        Scherm.Show()
     End Sub
 
     Private Sub CheckDays_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckDays1.CheckedChanged, CheckDays8.CheckedChanged, CheckDays30.CheckedChanged, CheckDaysNolimit.CheckedChanged
+        If Not sender.Checked OrElse sender Is LogFilter Then Exit Sub
+        If LogFilter IsNot Nothing AndAlso IsLocked(sender) Then
+            LogFilter.Checked = True
+            Exit Sub
+        End If
+        LogFilter = sender
+        FilterLog()
+    End Sub
+
+    ''' <summary>
+    ''' Shows only the log rows of the last 1, 8 or 30 days (the number in the CheckDays name), or all.
+    ''' </summary>
+    Private Sub FilterLog()
+        Dim Dagen As Integer = Val(Mid(LogFilter.Name, 10))
+        LogGrid.CurrentCell = Nothing
+        For Each Rij As DataGridViewRow In LogGrid.Rows
+            Rij.Visible = (Dagen = 0 OrElse CDate(Rij.Cells(0).Value) >= Date.Now.AddDays(-Dagen))
+        Next
     End Sub
 
     Private Sub DeleteLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteLog.Click
+        If IsLocked(sender) Then Exit Sub
+        If MsgBox("Wilt U het logboek wissen?", vbYesNo, "Mededeling") <> vbYes Then Exit Sub
+        LogGrid.Rows.Clear()
+        File.Delete(DataDir & "Log.dat")
+        AddLog("Logboek gewist", "N.V.T.", CurrentUser)
     End Sub
 
     Private Sub SaveLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveLog.Click
+        If IsLocked(sender) Then Exit Sub
+        SaveFileDialog1.InitialDirectory = DataDir.TrimEnd("\"c)
+        SaveFileDialog1.Filter = "Tekstbestanden (*.txt)|*.txt|All files (*.*)|*.*"
+        SaveFileDialog1.FileName = "Logboek_" & Format(Date.Now, "ddMMyy") & ".txt"
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Regels As New List(Of String)
+        For Each Rij As DataGridViewRow In LogGrid.Rows
+            If Rij.Visible Then Regels.Add(LogRegel(Rij, vbTab))
+        Next
+        File.WriteAllLines(SaveFileDialog1.FileName, Regels)
     End Sub
 
+    Private Function LogRegel(ByVal Rij As DataGridViewRow, ByVal Tussen As String) As String
+        Return Format(Rij.Cells(0).Value, "dd-MM-yyyy HH:mm:ss") & Tussen & Rij.Cells(1).Value & Tussen & Rij.Cells(2).Value & Tussen & Rij.Cells(3).Value
+    End Function
+
     Private Sub PrintLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintLog.Click
+        If IsLocked(sender) Then Exit Sub
+        Using Keuze As New PrintDatas
+            Keuze.Location = PrintLog.PointToScreen(Point.Empty)
+            If Keuze.ShowDialog() <> DialogResult.OK Then Exit Sub
+        End Using
+        PrintDocument1.DocumentName = "Logboek"
+        Try
+            PrintDocument1.Print()
+        Catch ex As Exception
+            MsgBox(ex.Message, , "Mededeling")
+        End Try
+    End Sub
+
+    Private Function TePrinten(ByVal Rij As Integer) As Boolean
+        Dim Datum As Date = LogGrid(0, Rij).Value
+        Return Datum >= FromprintDate AndAlso Datum <= ToprintDate
+    End Function
+
+    Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
+        PrintRij = 0
+    End Sub
+
+    ''' <summary>
+    ''' Prints the log rows from FromprintDate to ToprintDate, a line each, page after page.
+    ''' </summary>
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        Dim Letter As New Font("Arial", 9)
+        Dim y As Single = e.MarginBounds.Top
+        Dim Kolommen As Single() = {0, 130, 450, 560}
+        e.Graphics.DrawString("Logboek " & Me.Text, New Font("Arial", 11, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, y)
+        y += 2 * Letter.GetHeight(e.Graphics)
+        Do While PrintRij < LogGrid.RowCount AndAlso y + Letter.GetHeight(e.Graphics) <= e.MarginBounds.Bottom
+            If TePrinten(PrintRij) Then
+                Dim Velden As String() = Split(LogRegel(LogGrid.Rows(PrintRij), vbTab), vbTab)
+                For k As Integer = 0 To 3
+                    e.Graphics.DrawString(Velden(k), Letter, Brushes.Black, e.MarginBounds.Left + Kolommen(k), y)
+                Next
+                y += Letter.GetHeight(e.Graphics)
+            End If
+            PrintRij += 1
+        Loop
+        Do While PrintRij < LogGrid.RowCount AndAlso Not TePrinten(PrintRij)
+            PrintRij += 1
+        Loop
+        e.HasMorePages = PrintRij < LogGrid.RowCount
     End Sub
 
     Private Sub DataServerStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataServerStart.Click
+        If IsLocked(sender) Then Exit Sub
+        Try
+            Server1.Listen(Val(DataServerPort.Text))
+            AddLog("Dataserver gestart op poort " & DataServerPort.Text, "N.V.T.", CurrentUser)
+            SaveConfiguration()
+        Catch ex As Exception
+            AddLog("Dataserver niet gestart: " & ex.Message, "N.V.T.", CurrentUser)
+            MsgBox(ex.Message, , "Mededeling")
+        End Try
     End Sub
 
     Private Sub DataServerAbort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataServerAbort.Click
+        If IsLocked(sender) Then Exit Sub
+        Server1.Abort()
+        AddLog("Dataserver gestopt", "N.V.T.", CurrentUser)
+    End Sub
+
+    Private Sub DataServerPort_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DataServerPort.KeyPress
+        If IsLocked(sender) Then e.Handled = True
     End Sub
 #End Region
 
