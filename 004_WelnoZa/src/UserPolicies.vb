@@ -162,6 +162,8 @@ Public Class UserPolicies
 
     Private Sub UserPolicies_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
+        ' Commit a tick still being edited, so that it counts before the settings are saved.
+        PolicyGrid.EndEdit()
         ' Cancelling the close keeps the form instance for reuse. Every close saves the settings.
         e.Cancel = True
         Me.Visible = False

@@ -62,7 +62,11 @@ Public Class ToolbarTests
         Dim p = Global.WelnoZa.My.MyProject.Forms.UserPolicies
         Assert.True(p.Visible)
         p.RadioManager.Checked = True
-        p.PolicyGrid("Active", r).Value = False
+        ' The tick is still being edited when the window closes.
+        p.PolicyGrid.CurrentCell = p.PolicyGrid("Active", r)
+        p.PolicyGrid.BeginEdit(False)
+        CType(p.PolicyGrid.CurrentCell, DataGridViewCheckBoxCell).EditingCellFormattedValue = False
+        p.PolicyGrid.NotifyCurrentCellDirty(True)
         p.Close()
         Assert.Equal("5", UserArrays(r, 1))
         Assert.Equal("7", UserArrays(PolicyRij("RestoreButton"), 1))
