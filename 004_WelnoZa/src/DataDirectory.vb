@@ -53,6 +53,7 @@ Public Class DataDirectory
             Main.OnlySave = True
             Main.MenustripSync_Click(sender, Nothing)
             UserPolicies.SaveTabel()
+            ClientGroups.SaveGroups()
             Main.SaveConfiguration()
             Main.AddLog("Database directory gewijzigd", "N.V.T.", Nothing)
         Catch ex As Exception

@@ -917,18 +917,22 @@ Public Class Main
     ''' Prints the log rows from FromprintDate to ToprintDate, a line each, page after page.
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        ' In points (the margins are in hundredths of an inch): Mono places text in no other unit right.
+        e.Graphics.PageUnit = GraphicsUnit.Point
         Dim Letter As New Font("Arial", 9)
-        Dim y As Single = e.MarginBounds.Top
-        Dim Kolommen As Single() = {0, 130, 450, 560}
-        e.Graphics.DrawString("Logboek " & Me.Text, New Font("Arial", 11, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, y)
-        y += 2 * Letter.GetHeight(e.Graphics)
-        Do While PrintRij < LogGrid.RowCount AndAlso y + Letter.GetHeight(e.Graphics) <= e.MarginBounds.Bottom
+        Dim Regel As Single = Letter.GetHeight(e.Graphics)
+        Dim x As Single = e.MarginBounds.Left * 0.72F, y As Single = e.MarginBounds.Top * 0.72F
+        Dim Kolommen As Single() = {0, 125, 330, 392, e.MarginBounds.Width * 0.72F}
+        Dim Afkappen As New StringFormat(StringFormatFlags.NoWrap) With {.Trimming = StringTrimming.EllipsisCharacter}
+        e.Graphics.DrawString("Logboek " & Me.Text, New Font("Arial", 11, FontStyle.Bold), Brushes.Black, x, y)
+        y += 2 * Regel
+        Do While PrintRij < LogGrid.RowCount AndAlso y + Regel <= e.MarginBounds.Bottom * 0.72F
             If TePrinten(PrintRij) Then
                 Dim Velden As String() = Split(LogRegel(LogGrid.Rows(PrintRij), vbTab), vbTab)
                 For k As Integer = 0 To 3
-                    e.Graphics.DrawString(Velden(k), Letter, Brushes.Black, e.MarginBounds.Left + Kolommen(k), y)
+                    e.Graphics.DrawString(Velden(k), Letter, Brushes.Black, New RectangleF(x + Kolommen(k), y, Kolommen(k + 1) - Kolommen(k) - 5, Regel), Afkappen)
                 Next
-                y += Letter.GetHeight(e.Graphics)
+                y += Regel
             End If
             PrintRij += 1
         Loop

@@ -108,7 +108,7 @@ Public Class ToolbarTests
         Assert.Equal(nieuw, Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("HWC\Registration").GetValue("DATADIR"))
         Dim bck = Directory.GetFiles(nieuw, "Backup_*.bck").Single()
         Assert.Equal("oud", Text.Encoding.ASCII.GetString(M.BackupDelen(File.ReadAllBytes(bck))(5)))
-        Assert.True(File.Exists(Path.Combine(nieuw, "Index.dat")) And File.Exists(Path.Combine(nieuw, "UPol.dat")))
+        Assert.True({"Index.dat", "UPol.dat", "ClientGroups.dat", "Configuration.dat"}.All(Function(n) File.Exists(Path.Combine(nieuw, n))))
         Assert.Contains("Admin", File.ReadAllText(Path.Combine(nieuw, "Users.dat")))
     End Sub
 
