@@ -377,35 +377,35 @@ Public Class MainAutoRun
         Dim CamDataFile As Byte() = Nothing
         Dim Log As Byte() = Nothing
 
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "Index.dat") Then
-            Index = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "Index.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\Index.dat") Then
+            Index = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\Index.dat")
         End If
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "IOIndex.dat") Then
-            IOIndex = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "IOIndex.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\IOIndex.dat") Then
+            IOIndex = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\IOIndex.dat")
         End If
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "Configuration.dat") Then
-            Config = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "Configuration.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\Configuration.dat") Then
+            Config = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\Configuration.dat")
         End If
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "DataFile.dat") Then
-            DataFile = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "DataFile.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\DataFile.dat") Then
+            DataFile = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\DataFile.dat")
         End If
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "PCFile.dat") Then
-            PCFile = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "PCFile.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\PCFile.dat") Then
+            PCFile = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\PCFile.dat")
         End If
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "Users.dat") Then
-            Users = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "Users.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\Users.dat") Then
+            Users = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\Users.dat")
         End If
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "UPol.dat") Then
-            UPol = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "UPol.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\UPol.dat") Then
+            UPol = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\UPol.dat")
         End If
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "IODataFile.dat") Then
-            IODataFile = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "IODataFile.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\IODataFile.dat") Then
+            IODataFile = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\IODataFile.dat")
         End If
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "CamDataFile.dat") Then
-            CamDataFile = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "CamDataFile.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\CamDataFile.dat") Then
+            CamDataFile = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\CamDataFile.dat")
         End If
-        If My.Computer.FileSystem.FileExists(DirTb.Text & "Log.dat") Then
-            Log = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "Log.dat")
+        If My.Computer.FileSystem.FileExists(DirTb.Text & "\Log.dat") Then
+            Log = My.Computer.FileSystem.ReadAllBytes(DirTb.Text & "\Log.dat")
         End If
 
         ' The ten files are joined in a fixed order with this 4-byte separator between them. A
@@ -941,7 +941,7 @@ RegString:
         Dim ForigDir As String = DirTb.Text
         FolderBrowserDialog1.SelectedPath = DirTb.Text
 
-        If FolderBrowserDialog1.ShowDialog() <> DialogResult.Cancel Then
+        If FolderBrowserDialog1.ShowDialog(Me) <> DialogResult.Cancel Then
             DirTb.Text = FolderBrowserDialog1.SelectedPath
             DirTb.SelectionLength = 0
         End If
