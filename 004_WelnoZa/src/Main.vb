@@ -96,8 +96,9 @@ Public Class Main
     ''' </summary>
     Friend Sub LoadPolicies()
         Dim Rij As Integer = 0
-        StartUpFlag = True
+        ' Clear first: making UserPolicies runs its Radio_CheckedChanged, which clears StartUpFlag.
         UserPolicies.PolicyGrid.Rows.Clear()
+        StartUpFlag = True
         For i As Integer = 0 To PolicyNamen.GetUpperBound(0)
             AddPolicy(Rij, PolicyNamen(i, 0), PolicyNamen(i, 1))
         Next
@@ -251,6 +252,12 @@ Public Class Main
             RestartFlag = False
             Process.Start(Application.ExecutablePath)
         End If
+        If Reflection.Assembly.GetEntryAssembly() Is GetType(Main).Assembly Then
+            ' Login's Afsluiten pumps messages right after closing Main; under Mono that takes away
+            ' the quit message, so the program is ended once that handler is done.
+            Dim Einde As New Timer With {.Interval = 1, .Enabled = True}
+            AddHandler Einde.Tick, Sub() Environment.Exit(0)
+        End If
     End Sub
 
     Public Sub AddLog(ByVal Tekst As String, ByVal Locatie As String, ByVal Gebruiker As String)
@@ -283,7 +290,7 @@ Public Class Main
     ''' marks and, unless OnlySave, logs the sync under the current user.
     ''' </summary>
     Public Sub MenustripSync_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenustripSync.Click
-        If IsLocked(sender) Then Exit Sub
+        If sender Is MenustripSync AndAlso IsLocked(sender) Then Exit Sub
         SaveGrid(DataGrid, "Index.dat")
         SaveGrid(PCConfig, "PCFile.dat")
         SaveGrid(IOGrid, "IOIndex.dat")
