@@ -96,8 +96,9 @@ Public Class Main
     ''' </summary>
     Friend Sub LoadPolicies()
         Dim Rij As Integer = 0
-        StartUpFlag = True
+        ' Clear first: making UserPolicies runs its Radio_CheckedChanged, which clears StartUpFlag.
         UserPolicies.PolicyGrid.Rows.Clear()
+        StartUpFlag = True
         For i As Integer = 0 To PolicyNamen.GetUpperBound(0)
             AddPolicy(Rij, PolicyNamen(i, 0), PolicyNamen(i, 1))
         Next
@@ -251,6 +252,12 @@ Public Class Main
             RestartFlag = False
             Process.Start(Application.ExecutablePath)
         End If
+        If Reflection.Assembly.GetEntryAssembly() Is GetType(Main).Assembly Then
+            ' Login's Afsluiten pumps messages right after closing Main; under Mono that takes away
+            ' the quit message, so the program is ended once that handler is done.
+            Dim Einde As New Timer With {.Interval = 1, .Enabled = True}
+            AddHandler Einde.Tick, Sub() Environment.Exit(0)
+        End If
     End Sub
 
     Public Sub AddLog(ByVal Tekst As String, ByVal Locatie As String, ByVal Gebruiker As String)
@@ -283,7 +290,7 @@ Public Class Main
     ''' marks and, unless OnlySave, logs the sync under the current user.
     ''' </summary>
     Public Sub MenustripSync_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenustripSync.Click
-        If IsLocked(sender) Then Exit Sub
+        If sender Is MenustripSync AndAlso IsLocked(sender) Then Exit Sub
         SaveGrid(DataGrid, "Index.dat")
         SaveGrid(PCConfig, "PCFile.dat")
         SaveGrid(IOGrid, "IOIndex.dat")
@@ -383,236 +390,18 @@ Public Class Main
 
     End Function
 
-#Region "Licentie (as StApp's MainAutoRun)"
-    Private Const VALID_CHARACTERS As String = "0123456789ABCDEFGHJKLMNPQRSTUVWXYZ"
-    Dim AppNaam As String = "HWC2718179"
-    Private Const DEFAULT_FORMAT As String = "&&&&-&&&&-&&&&-&&&&-&&&&"
-    Private Const NUMMERIC_FORMAT As String = "&&&&-&&&&-&&&&-&&&&-&&&&-&&&&-&&&&"
-    Private Const ACTIVATION_FORMAT As String = "&&&&&-&&&&&-&&&&&-&&&&&-&&&&&"
-    Private Const NUMMERICCHK_FORMAT As String = "&&&&-&&&&"
-
-    Private Function StringCharDelete(ByVal source As String, ByVal pos As Integer) As String
-        Dim newString As String = ""
-
-        ' pos is 1-based; the character at pos is removed and the rest kept.
-        newString = Microsoft.VisualBasic.Left(source, pos - 1)
-        newString = newString & Microsoft.VisualBasic.Mid(source, pos + 1)
-        Return newString
-    End Function
-
-    Public Function CreateKey(ByVal ApplicationKey As String, _
-                              ByVal UserName As String, _
-                              Optional ByVal sFormat As String = DEFAULT_FORMAT, _
-                              Optional ByVal ValidCharacters As String = VALID_CHARACTERS) As String
-        Dim rtn As String = ""
-        Dim key As String = Nothing
-        Dim uName As String = Nothing
-        Dim keyChar As String = Nothing
-        Dim unameChar As String = Nothing
-        Dim sIndex As Integer
-        Dim keyIndex As Integer
-        Dim curIndex As Integer
-        Dim rtnIndex As String = ""
-        Dim i As Integer, i1 As Integer
-
-        uName = LCase$(Trim$(UserName))
-        If Len(uName) = 0 Then
-            ' Err.Raise throws, so a blank user name reaches the caller as an exception, not as a
-            ' return value.
-            Err.Raise(1001, , "Invalid Username")
-            Return "ERROR"
-        End If
-
-        For sIndex = 1 To CountAmpersands(sFormat)
-            ' Characters are taken cyclically from position 2 onward (sIndex Mod Len + 1), so the
-            ' first character is used last. ApplicationKey must not be empty, because its length
-            ' is a Mod divisor.
-            unameChar = Mid$(uName, (sIndex Mod Len(uName)) + 1, 1)
-            keyChar = Mid$(ApplicationKey, (sIndex Mod Len(ApplicationKey)) + 1, 1)
-            ' Both key indexes fall in 1..Len(ValidCharacters), which is 34 for VALID_CHARACTERS.
-            ' XOR with at most 34 keeps a 0..255 code in 0..255, so Chr always accepts it.
-            keyIndex = ((Asc(keyChar) * (sIndex) * Len(ApplicationKey) + 1) Mod Len(ValidCharacters)) + 1
-            unameChar = Chr((Asc(unameChar) Xor keyIndex))
-            ' This uses Len(UserName), the untrimmed argument, while the character itself comes
-            ' from the trimmed, lower-cased uName. Changing either one alters every key already
-            ' issued.
-            keyIndex = ((Asc(keyChar) * (sIndex) * Len(UserName) + 1) Mod Len(ValidCharacters)) + 1
-            unameChar = Chr((Asc(unameChar) Xor keyIndex))
-            curIndex = ((Asc(unameChar) Xor Asc(keyChar)) Mod Len(ValidCharacters)) + 1
-            rtnIndex = rtnIndex & Mid$(ValidCharacters, curIndex, 1)
-        Next sIndex
-
-        ' Only these four formats are grouped: 20 ampersands give 5 groups of 4, 28 give 7 groups
-        ' of 4 (34 characters), and 8 give "XXXX-XXXX". Any other format returns the raw
-        ' characters without dashes.
-        If ((InStr(1, sFormat, "-") <> 0) _
-          And (sFormat = DEFAULT_FORMAT Or sFormat = NUMMERIC_FORMAT Or sFormat = NUMMERICCHK_FORMAT)) Then
-            For keyIndex = 1 To CountAmpersands(sFormat)
-                rtn = rtn & Mid$(rtnIndex, keyIndex, 4) & "-"
-                ' Together with Next this steps by 4, so each pass copies the next 4-character
-                ' group.
-                keyIndex = keyIndex + 3
-            Next keyIndex
-
-            rtn = Microsoft.VisualBasic.Left(rtn, Len(rtn) - 1)
-
-        ElseIf ((InStr(1, sFormat, "-") <> 0) And sFormat = ACTIVATION_FORMAT) Then
-            For keyIndex = 1 To CountAmpersands(sFormat)
-                rtn = rtn & Mid$(rtnIndex, keyIndex, 5) & "-"
-                keyIndex = keyIndex + 4
-            Next keyIndex
-
-            rtn = Microsoft.VisualBasic.Left(rtn, Len(rtn) - 1)
-        Else
-            rtn = rtnIndex
-        End If
-
-        CreateKey = rtn
-    End Function
-
+#Region "Licentie"
+    ''' <summary>
+    ''' StApp's own check of a licence or upgrade code (the same CDCODE and AppNaam); StApp.exe lies
+    ''' beside this program. A valid code of 82 characters also activates the client groups.
+    ''' </summary>
     Public Function RetrieveLicentie(ByVal LCode As String) As Integer
-        Dim VKey As String
-        Dim draai As Integer
-        Dim key As String
-        Dim Service As String
-        Dim ControlNum As Integer
-        Dim mService As String
-        Dim mKey As String
-        Dim Verloop As String
-        Dim mVerloop As String
-        Dim keyOffset As Integer
-
-        keyOffset = 0
-        Service = ""
-        ControlNum = 0
-        Dim gemaakt As String
-        Dim SLeutel As String = LCode
-        Dim Sleutel2 As String = ""
-        Dim Product As String = ""
-
-        mService = Nothing
-        mVerloop = Nothing
-
-        ' Full Length 72 chars.
-
-        If Len(LCode) <> 72 And Len(LCode) <> 82 Then
-            Return 0
-        End If
-
-        ' An 82-character code carries 10 extra trailing characters. Only the first 72 are
-        ' checked.
-        If Len(LCode) > 72 Then
-            mVerloop = Microsoft.VisualBasic.Right(LCode, 10)
-            SLeutel = Microsoft.VisualBasic.Left(LCode, 72)
-
-        End If
-
-        ' These four characters, read as a decimal number, must equal the sum of the character
-        ' codes of the other 68. They are deleted from the highest position down, so the lower
-        ' positions stay valid.
-        Service = Mid(SLeutel, 40, 1) & Mid(SLeutel, 43, 1) & Mid(SLeutel, 46, 1) & Mid(SLeutel, 49, 1)
-        SLeutel = StringCharDelete(SLeutel, 49)
-        SLeutel = StringCharDelete(SLeutel, 46)
-        SLeutel = StringCharDelete(SLeutel, 43)
-        SLeutel = StringCharDelete(SLeutel, 40)
-
-        Dim i As Integer
-        i = 0
-
-        For i1 As Integer = 1 To Len(SLeutel)
-            i = i + Asc(Mid(SLeutel, i1, 1))
-        Next
-
-        If i <> Val(Service) Then
-            Return 0
-        End If
-
-        Dim ControlString(4) As String
-        ' These five characters must match CDCODE positions 1, 8, 15, 22 and 29. A code issued for
-        ' another CD code is rejected.
-        ControlString(0) = (Mid(SLeutel, 5, 1))
-        ControlString(1) = (Mid(SLeutel, 10, 1))
-        ControlString(2) = (Mid(SLeutel, 15, 1))
-        ControlString(3) = (Mid(SLeutel, 20, 1))
-        ControlString(4) = (Mid(SLeutel, 25, 1))
-
-        mKey = ControlString(0) & ControlString(1) & ControlString(2) & ControlString(3) & ControlString(4)
-
-        Verloop = mKey
-
-        ' Deleted highest first for the same reason, leaving 63 characters.
-        SLeutel = StringCharDelete(SLeutel, 25)
-        SLeutel = StringCharDelete(SLeutel, 20)
-        SLeutel = StringCharDelete(SLeutel, 15)
-        SLeutel = StringCharDelete(SLeutel, 10)
-        SLeutel = StringCharDelete(SLeutel, 5)
-
-        Dim sCDCode As String
-        sCDCode = My.Computer.Registry.GetValue("HKEY_CLASSES_ROOT\HWC\Registration", "CDCODE", Nothing)
-
-        If sCDCode = "" Then
-            Return 0
-        Else
-            Dim strCD(4) As String
-            strCD(0) = Mid(sCDCode, 1, 1)
-            strCD(1) = Mid(sCDCode, 8, 1)
-            strCD(2) = Mid(sCDCode, 15, 1)
-            strCD(3) = Mid(sCDCode, 22, 1)
-            strCD(4) = Mid(sCDCode, 29, 1)
-
-            sCDCode = strCD(0) & strCD(1) & strCD(2) & strCD(3) & strCD(4)
-            If sCDCode <> Verloop Then
-                Return 0
-            End If
-        End If
-
-        keyOffset = Asc(Microsoft.VisualBasic.Left(SLeutel, 1))
-
-        ' '0'..'9' map to 0..9 and 'A' (65) maps to 11, 'B' to 12. The offset selects where the
-        ' five result digits start.
-        If keyOffset > 64 Then
-            keyOffset = (keyOffset - 64) + 10
-        Else
-            keyOffset = keyOffset - 48
-        End If
-        Sleutel2 = Verloop & StrReverse(Verloop)
-
-        Sleutel2 = CreateKey(Sleutel2, AppNaam, "&&&&&&&&&&", VALID_CHARACTERS)
-        Sleutel2 = CreateKey(Sleutel2, AppNaam, "&&&&&&&&&&", VALID_CHARACTERS)
-        Sleutel2 = CreateKey(Sleutel2, AppNaam, "&&&&&&&&&&", VALID_CHARACTERS)
-        Sleutel2 = CreateKey(Sleutel2, AppNaam, "&&&&&&&&&&", VALID_CHARACTERS)
-        Sleutel2 = CreateKey(Sleutel2, AppNaam, "&&&&&&&&&&", VALID_CHARACTERS)
-
-        Sleutel2 = CreateKey(Sleutel2, Service, "&&&&&&&&&&", VALID_CHARACTERS)
-
-        Dim ControlString_2(4) As String
-        ControlString_2(0) = Mid(SLeutel, keyOffset + 2, 1)
-        ControlString_2(1) = Mid(SLeutel, keyOffset + 4, 1)
-        ControlString_2(2) = Mid(SLeutel, keyOffset + 6, 1)
-        ControlString_2(3) = Mid(SLeutel, keyOffset + 8, 1)
-        ControlString_2(4) = Mid(SLeutel, keyOffset + 10, 1)
-
-        mService = ControlString_2(0) & ControlString_2(1) & ControlString_2(2) & ControlString_2(3) & ControlString_2(4)
-
-        ' The result is Val of five characters, so 0 means "rejected". It is also 0 when those
-        ' characters do not begin with a digit.
-        ' A valid code of 82 characters also activates the client groups.
-        If Val(mService) <> 0 Then GroupActive = (Len(LCode) = 82)
-        Return Val(mService)
-
-
-    End Function
-
-    Private Function CountAmpersands(ByVal Format As String) As Integer
-        Dim rtn As Integer
-
-        For i As Integer = 1 To Len(Format)
-            If (Mid(Format, i, 1) = "&") Then
-                rtn = rtn + 1
-            End If
-        Next i
-
-        CountAmpersands = rtn
+        Dim Resultaat As Integer
+        Using Setup As New StApp.MainAutoRun
+            Resultaat = Setup.RetrieveLicentie(LCode)
+        End Using
+        If Resultaat <> 0 Then GroupActive = (Len(LCode) = 82)
+        Return Resultaat
     End Function
 #End Region
 
