@@ -8,6 +8,7 @@ Public Class Main
     Public IORadioNochange As Integer   'Bij 1 markeert IOGrid_CellValueChanged niets
     Public IODataChanged As Boolean     'IO-gegevens gewijzigd sinds de laatste sync
     Friend Loading As Boolean           'Grids worden vanuit code gevuld: geen wijzigingsmarkering
+    Private PolicyKolommen As List(Of DataGridViewColumn)   'Bij de eerste LoadPolicies, voor CheckPolicy ReadOnly wijzigt
 
     Private ReadOnly CryptKey As Byte() = System.Text.Encoding.ASCII.GetBytes("HWC-WelnoZa-2008")
 
@@ -72,6 +73,8 @@ Public Class Main
         For Row As Integer = 0 To DataGrid.RowCount - 1
             DataGrid("LocNr", Row).Value = Row + 1
         Next
+        Array.Clear(LocatieBuffer, 0, LocatieBuffer.Length)
+        Array.Clear(IOkaartBuffer, 0, IOkaartBuffer.Length)
         For Each Regel As String() In ReadRows("DataFile.dat")
             For Veld As Integer = 1 To Regel.Length - 1
                 LocatieBuffer(Val(Regel(0)), Veld - 1) = If(Regel(Veld) = "", Nothing, Regel(Veld))
@@ -91,8 +94,9 @@ Public Class Main
     End Sub
 
     ''' <summary>
-    ''' One PolicyGrid row per name that CheckPolicy knows and per grid column, all roles allowed
-    ''' (mask 7), then UPol.dat, as UserPolicies.SaveTabel writes it, over those defaults.
+    ''' One PolicyGrid row per name that CheckPolicy knows and per grid column that it checks and the
+    ''' designer leaves editable, all roles allowed (mask 7), then UPol.dat, as UserPolicies.SaveTabel
+    ''' writes it, over those defaults.
     ''' </summary>
     Friend Sub LoadPolicies()
         Dim Rij As Integer = 0
@@ -102,10 +106,16 @@ Public Class Main
         For i As Integer = 0 To PolicyNamen.GetUpperBound(0)
             AddPolicy(Rij, PolicyNamen(i, 0), PolicyNamen(i, 1))
         Next
-        For Each Grid As DataGridView In {DataGrid, PCConfig, IOGrid, CamGrid, UserGrid}
-            For Each Kolom As DataGridViewColumn In Grid.Columns
-                AddPolicy(Rij, Kolom.Name, Grid.Parent.Text & ": " & Kolom.HeaderText & " wijzigen")
+        If PolicyKolommen Is Nothing Then
+            ' CheckPolicy leaves the last column of these grids and the last two of CamGrid alone.
+            PolicyKolommen = New List(Of DataGridViewColumn)
+            For Each Grid As DataGridView In {DataGrid, PCConfig, IOGrid, CamGrid, UserGrid}
+                Dim Overslaan As Integer = If(Grid Is UserGrid, 0, If(Grid Is CamGrid, 2, 1))
+                PolicyKolommen.AddRange(Grid.Columns.Cast(Of DataGridViewColumn).Take(Grid.ColumnCount - Overslaan).Where(Function(Kolom) Not Kolom.ReadOnly))
             Next
+        End If
+        For Each Kolom As DataGridViewColumn In PolicyKolommen
+            AddPolicy(Rij, Kolom.Name, Kolom.DataGridView.Parent.Text & ": " & Kolom.HeaderText & " wijzigen")
         Next
         If File.Exists(DataDir & "UPol.dat") Then
             Dim Filefree As Integer = FreeFile()
@@ -206,6 +216,7 @@ Public Class Main
     End Function
 
     Friend Sub Logout()
+        If UserPolicies.Visible Then UserPolicies.Close()
         AddLog("Server gebruiker afgemeld", "N.V.T.", CurrentUser)
         CurrentUser = ""
         CurrentConfigUser = ""
@@ -263,7 +274,9 @@ Public Class Main
     Public Sub AddLog(ByVal Tekst As String, ByVal Locatie As String, ByVal Gebruiker As String)
         Dim Tijd As Date = Date.Now
         LogGrid.Rows.Add(Tijd, Tekst, Locatie, Gebruiker)
-        File.AppendAllText(DataDir & "Log.dat", Format(Tijd, "yyyy-MM-dd HH:mm:ss") & vbTab & Tekst & vbTab & Locatie & vbTab & Gebruiker & vbCrLf)
+        ' One entry a line: a line break or tab in a field would split it when LoadData reads it back.
+        Dim Velden As String() = {Format(Tijd, "yyyy-MM-dd HH:mm:ss"), Tekst, Locatie, Gebruiker}
+        File.AppendAllText(DataDir & "Log.dat", String.Join(vbTab, Velden.Select(Function(Veld) System.Text.RegularExpressions.Regex.Replace(Veld & "", "\r\n|[\r\n\t]", " "))) & vbCrLf)
     End Sub
 
     Public Sub SaveConfiguration()
@@ -320,6 +333,7 @@ Public Class Main
             For Each Row As DataGridViewRow In Grid.Rows
                 Row.Cells(0).Style.BackColor = Color.Empty
             Next
+            Grid.Invalidate()   ' Mono does not repaint a cell for a new style colour
         Next
         MenustripSync.Enabled = False
         IODataChanged = False

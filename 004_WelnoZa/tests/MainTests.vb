@@ -131,6 +131,7 @@ Public Class MainTests
         Assert.Contains("Server gebruiker afgemeld" & vbTab & "N.V.T." & vbTab & "Admin", Data("Log.dat"))
 
         LogIn("Admin", "")
+        m.UserGroups.PerformClick()
         AllClickAndKeyTimer = 3
         m.PreFilterMessage(Message.Create(m.Handle, &H100, IntPtr.Zero, IntPtr.Zero))   ' a key resets it
         Assert.Equal(AutoLogOff, AllClickAndKeyTimer)
@@ -138,6 +139,8 @@ Public Class MainTests
         DialogCloser.Pump(1500)
         Assert.Equal("", CurrentUser)
         Assert.True(Login.Visible)
+        Assert.False(Pol.Visible)   ' closed, and so saved, before the log-off
+        Assert.True(File.Exists(Path.Combine(Dir, "UPol.dat")))
     End Sub
 
     <Fact>
@@ -156,13 +159,37 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Public Sub EveryPolicyRowLocksWhatItNamesAndReadOnlyColumnsStay()
+        Dim m = Start()
+        LogIn("Admin", "")
+        Assert.True(m.DataGrid.Columns("LocNr").ReadOnly And m.IOGrid.Columns("IOID").ReadOnly)
+        For rij = 0 To Pol.PolicyGrid.RowCount - 1
+            Dim naam = CStr(Pol.PolicyGrid(0, rij).Value)
+            Dim doel = GetType(Main).GetProperty(If(naam = "CheckDays", "CheckDays1", naam), BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(m)
+            For Each code In {"6", "7"}   ' with and without the administrator bit
+                UserArrays(rij, 1) = code
+                CheckPolicy()
+                Assert.True(code = "6" = If(TypeOf doel Is DataGridViewColumn, doel.ReadOnly, CStr(doel.Tag) = "Locked"), naam)
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub AddLogWritesLogDat()
         Dim m = Start()
         m.AddLog("Deur open", "Hal", "jan")
         Assert.EndsWith(vbTab & "Deur open" & vbTab & "Hal" & vbTab & "jan" & vbCrLf, Data("Log.dat"))
         Assert.Equal("Deur open", m.LogGrid("LogText", m.LogGrid.RowCount - 1).Value)
+        ' A message with a line break (Mono's for a port out of range) stays one entry.
+        LogIn("Admin", "")
+        m.Tabbladen.SelectedTab = m.TabServer
+        m.DataServerPort.Text = "99999"
+        Using closer As New DialogCloser()
+            m.DataServerStart.PerformClick()
+        End Using
         m = Restart(m)
         Assert.Contains("Hal", m.LogGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("LogLocatie").Value)))
+        Assert.Single(m.LogGrid.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("LogText").Value).StartsWith("Dataserver niet gestart: ")))
     End Sub
 
     <Fact>

@@ -240,7 +240,9 @@ Public Class ToolbarTests
         Assert.Equal(New Byte() {Asc("i"), &HFF, &HFE, &HFF, &HFE, &HFF, &HFE, &HFF, &HFE}, bytes.Take(9).ToArray())
         Assert.Equal(11, M.BackupDelen(bytes).Count)
 
-        ' A backup of StApp has ten parts (no client groups): only what it holds can be restored.
+        ' A backup of StApp has ten parts (no client groups): only what it holds can be restored,
+        ' and its empty DataFile part leaves no earlier location data behind.
+        LocatieBuffer(0, 0) = "oud"
         Dim sep = New Byte() {&HFF, &HFE, &HFF, &HFE}
         Dim stapp = Data("stapp.bck")
         File.WriteAllBytes(stapp, New Byte() {Asc("i")}.Concat(Enumerable.Repeat(sep, 9).SelectMany(Function(s) s)).Concat({Asc("l")}).ToArray())
@@ -248,11 +250,13 @@ Public Class ToolbarTests
         Using closer As New DialogCloser(Sub(f)
                                              If TypeOf f IsNot RestoreConfig Then Kies(M.OpenFileDialog1, stapp) : Exit Sub
                                              patroon = RestorePattern.Skip(1).ToArray()
-                                             CType(f, RestoreConfig).Button2.PerformClick()
+                                             CType(f, RestoreConfig).LogCheck.Checked = False
+                                             CType(f, RestoreConfig).Button1.PerformClick()
                                          End Sub)
             M.RestoreButton.PerformClick()
         End Using
         Assert.Equal({False, False, False, True, False, False, False, False, True}, patroon)
+        Assert.Null(LocatieBuffer(0, 0))
     End Sub
 
     <Fact>
