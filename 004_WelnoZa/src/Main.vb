@@ -8,7 +8,7 @@ Public Class Main
     Public IORadioNochange As Integer   'Bij 1 markeert IOGrid_CellValueChanged niets
     Public IODataChanged As Boolean     'IO-gegevens gewijzigd sinds de laatste sync
     Friend Loading As Boolean           'Grids worden vanuit code gevuld: geen wijzigingsmarkering
-    Private PolicyKolommen As List(Of DataGridViewColumn)   'Bij de eerste LoadPolicies, voor CheckPolicy ReadOnly wijzigt
+    Private PolicyKolommen As List(Of DataGridViewColumn)   'Kolommen met een machtiging, bepaald voordat CheckPolicy ReadOnly wijzigt
 
     Private ReadOnly CryptKey As Byte() = System.Text.Encoding.ASCII.GetBytes("HWC-WelnoZa-2008")
 
