@@ -25,9 +25,11 @@ Public Class ClientGroups
             GroupName.Text = ClientGroeps(CurrentGroup, 30)
         End If
 
-        ' Only stations with a description, IP, data and audio value are listed.
+        ' Only stations with a description, IP, data and audio value are listed, at most 30: slot 30
+        ' of a group holds its name.
         For row = 0 To Main.PCConfig.RowCount - 1
-            If Main.PCConfig.Item("PCDescription", row).Value = "" Then
+            If GroupListBox.Items.Count = 30 Then
+            ElseIf Main.PCConfig.Item("PCDescription", row).Value = "" Then
             ElseIf Main.PCConfig.Item("PCIP", row).Value = "" Then
             ElseIf Main.PCConfig.Item("PCData", row).Value = "" Then
             ElseIf Main.PCConfig.Item("PCAudio", row).Value = "" Then
@@ -208,9 +210,11 @@ NextGroup:
 
         bytes = Nothing
         ' Writes 9 x 31 = 279 fields, group by group, joined by "~" with no trailing separator.
-        ' Nothing is written as an empty field.
+        ' Nothing is written as an empty field. A "~" in a name or station is dropped, here and in
+        ' memory, so that it can't split a field.
         For i = 0 To 8
             For j = 0 To 30
+                ClientGroeps(i, j) = Replace(ClientGroeps(i, j), "~", "")
                 txs = txs & ClientGroeps(i, j)
                 If i = 8 And j = 30 Then Exit For
                 txs = txs & "~"
@@ -249,6 +253,9 @@ NextGroup:
                     i = i + 1
                 Next
             Next
+        Else
+            ' With no file there are no saved groups.
+            Array.Clear(ClientGroeps, 0, ClientGroeps.Length)
         End If
     End Sub
 

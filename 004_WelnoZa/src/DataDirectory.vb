@@ -58,6 +58,7 @@ Public Class DataDirectory
             Main.AddLog("Database directory gewijzigd", "N.V.T.", Nothing)
         Catch ex As Exception
             DataDir = oldDir
+            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\HWC\Registration", "DATADIR", Microsoft.VisualBasic.Left(oldDir, Len(oldDir) - 1))
             Main.AddLog("Database directory niet gewijzigd", "N.V.T.", Nothing)
             MsgBox(ex.Message)
         End Try
@@ -65,6 +66,7 @@ Public Class DataDirectory
     End Sub
     Private Sub DirTb_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles DirTb.KeyDown
         e.Handled = True
+        e.SuppressKeyPress = True
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click

@@ -17,7 +17,7 @@ Public Class Login
             If UCase(Username.Text) <> UCase(Main.UserGrid.Item("UserName", kx).Value) Then
                 ' Do Nothing
             Else
-                If UCase(Password.Text) <> UCase(CStr(Main.UserGrid.Item("Password", kx).Value)) Then
+                If Password.Text <> CStr(Main.UserGrid.Item("Password", kx).Value) Then
                     ' Do Nothing
                 Else
                     If Main.UserGrid.Item("UserActive", kx).Value = False Then
@@ -46,6 +46,11 @@ Public Class Login
         If Microsoft.VisualBasic.Left(CurrentLicense, 3) <> "Lic" Then
             MsgBox("Gebruiker kan niet aangemeld worden, controleer de inloggegevens", , "Mededeling")
             Main.AddLog("Server gebruiker aanmelding mislukt", "N.V.T.", Username.Text)
+            ' A user without a licence was already shown above: take that back.
+            CurrentUser = ""
+            Main.MenuStripLogout.Enabled = False
+            Main.UserTxt.Visible = False
+            Main.Label1.Visible = False
             Exit Sub
         End If
 

@@ -72,13 +72,15 @@ Public Class MainTests
             LogIn("", "")
             LogIn("Admin", "fout")
             LogIn("piet", "pw")
+            LogIn("piet", "PW")   ' the password is case-sensitive
             CurrentConfigUser = "jan"
             LogIn("Admin", "")
-            Assert.Equal(4, closer.Texts.Count)
+            Assert.Equal(5, closer.Texts.Count)
             Assert.StartsWith("Gebruikersnaam of wachtwoord niet ingevoerd", closer.Texts(0))
             Assert.StartsWith("Gebruiker kan niet aangemeld worden", closer.Texts(1))
             Assert.StartsWith("Gebruikersaccount is gedeactiveerd", closer.Texts(2))
-            Assert.StartsWith("De configuratie wordt gemuteerd door gebruiker: [jan]", closer.Texts(3))
+            Assert.StartsWith("Gebruiker kan niet aangemeld worden", closer.Texts(3))
+            Assert.StartsWith("De configuratie wordt gemuteerd door gebruiker: [jan]", closer.Texts(4))
         End Using
         Assert.Equal("", CurrentUser)
         Assert.False(m.Tabbladen.Enabled)

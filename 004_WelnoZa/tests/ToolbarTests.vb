@@ -97,13 +97,21 @@ Public Class ToolbarTests
         Dim nieuw = Data("nieuw")
         Directory.CreateDirectory(nieuw)
         File.WriteAllText(Path.Combine(nieuw, "Users.dat"), "oud")
+        Dim getypt As String = Nothing
         Using closer As New DialogCloser(Sub(f)
-                                             CType(f, DataDirectory).DirTb.Text = nieuw
+                                             ' The folder can't be typed, only chosen.
+                                             Dim vak = CType(f, DataDirectory).DirTb
+                                             Dim toets = GetType(TextBox).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                             toets.Invoke(vak, {Message.Create(vak.Handle, &H100, New IntPtr(Keys.X), IntPtr.Zero)})
+                                             toets.Invoke(vak, {Message.Create(vak.Handle, &H102, New IntPtr(AscW("x"c)), IntPtr.Zero)})
+                                             getypt = vak.Text
+                                             vak.Text = nieuw
                                              f.BeginInvoke(Sub() CType(f, DataDirectory).OKButton.PerformClick())
                                          End Sub)
             M.DestinationDir.PerformClick()
             Assert.StartsWith("De backup is opgeslagen in:", closer.Texts(1))
         End Using
+        Assert.Equal(Dir, getypt)
         Assert.Equal(nieuw & "\", DataDir)
         Assert.Equal(nieuw, Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("HWC\Registration").GetValue("DATADIR"))
         Dim bck = Directory.GetFiles(nieuw, "Backup_*.bck").Single()
@@ -138,6 +146,7 @@ Public Class ToolbarTests
         Client("PC1", poort)
         Array.Clear(ClientGroeps, 0, ClientGroeps.Length)
         ClientGroeps(1, 30) = "Groep1"
+        Global.WelnoZa.My.MyProject.Forms.ClientGroups.SaveGroups()   ' the saved groups
         LocatieBuffer(0, 11) = "# ^Groep1" : LocatieBuffer(1, 163) = "# ^Groep1" : LocatieBuffer(2, 12) = "# ^Groep2"
         ' A GSM client is refused.
         M.PCConfig("ModeSelect", 0).Value = "GSM"
@@ -151,13 +160,14 @@ Public Class ToolbarTests
         Assert.Null(ClientGroeps(1, 0))
 
         M.PCConfig("ModeSelect", 0).Value = "LAN"
-        Using closer As New DialogCloser(Sub(f) f.BeginInvoke(Sub() Hernoem(CType(f, ClientGroups), "Hal", True)))
+        Using closer As New DialogCloser(Sub(f) f.BeginInvoke(Sub() Hernoem(CType(f, ClientGroups), "Hal~1", True)))
             M.ClientGroupButton.PerformClick()
         End Using
-        Assert.Equal("Hal", ClientGroeps(1, 30))
+        ' "~" separates the fields of ClientGroups.dat, so it is dropped from the name.
+        Assert.Equal("Hal1", ClientGroeps(1, 30))
         Assert.Equal("PC1^127.0.0.1^" & poort & "^5001^LAN", ClientGroeps(1, 0))
-        Assert.Equal({"# ^Hal", "# ^Hal", "# ^Groep2"}, {LocatieBuffer(0, 11), LocatieBuffer(1, 163), LocatieBuffer(2, 12)})
-        Assert.Contains("# ^Hal", File.ReadAllText(Data("DataFile.dat")))
+        Assert.Equal({"# ^Hal1", "# ^Hal1", "# ^Groep2"}, {LocatieBuffer(0, 11), LocatieBuffer(1, 163), LocatieBuffer(2, 12)})
+        Assert.Contains("# ^Hal1", File.ReadAllText(Data("DataFile.dat")))
         Using ontvangen = luister.AcceptTcpClient(), lezer As New StreamReader(ontvangen.GetStream())
             Assert.Equal(File.ReadAllText(Data("ClientGroups.dat")), lezer.ReadToEnd())
         End Using
@@ -171,7 +181,8 @@ Public Class ToolbarTests
         Using closer As New DialogCloser(Sub(f) f.BeginInvoke(Sub() Hernoem(CType(f, ClientGroups), "Weg", False)))
             M.ClientGroupButton.PerformClick()
         End Using
-        Assert.Equal("Hal", ClientGroeps(1, 30))
+        Assert.Equal("Hal1", ClientGroeps(1, 30))
+        Assert.Equal("PC1^127.0.0.1^" & poort & "^5001^LAN", ClientGroeps(1, 0))
     End Sub
 
     Private Shared Sub Hernoem(g As ClientGroups, naam As String, ok As Boolean)
