@@ -2,8 +2,8 @@ Public Class MainAutoRun
 
 #Region "DLL loading"
 
-    Private Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As Long
-    Private Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Long) As Long
+    Private Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As IntPtr
+    Private Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As IntPtr) As Long
 
 #End Region
 
@@ -28,8 +28,8 @@ Public Class MainAutoRun
 
     Function IsDLLAvailable(ByVal DllFilename As String) As Boolean
 
-        Dim hLib As Long = LoadLibrary(DllFilename)
-        If hLib > 32 Then
+        Dim hLib As IntPtr = LoadLibrary(DllFilename)
+        If hLib.ToInt64 > 32 Then
             FreeLibrary(hLib)
             Return True
         Else
@@ -43,7 +43,12 @@ Public Class MainAutoRun
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
 
         Dim Directory As String = ""
-        My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\HWC\Registration", "DATADIR_CLIENT", DirTb.Text)
+        Try
+            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\HWC\Registration", "DATADIR_CLIENT", DirTb.Text)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
         Me.Close()
     End Sub
 
@@ -60,6 +65,7 @@ Public Class MainAutoRun
 
     Private Sub DirTb_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DirTb.KeyDown
         e.Handled = True
+        e.SuppressKeyPress = True
     End Sub
 
     Private Sub MainAutoRun_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
@@ -95,8 +101,13 @@ Public Class MainAutoRun
         proc.UseShellExecute = True
         Try
             Audio_TapiProc = Process.Start(proc)
+            Audio_TapiProc.WaitForExit()
 
-            tmpRegInfo = "Audio module : Registratie gelukt"
+            If Audio_TapiProc.ExitCode = 0 Then
+                tmpRegInfo = "Audio module : Registratie gelukt"
+            Else
+                tmpRegInfo = "Audio module : Registratie niet gelukt"
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             tmpRegInfo = "Audio module : Registratie niet gelukt"

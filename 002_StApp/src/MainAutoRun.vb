@@ -964,6 +964,7 @@ RegString:
 
     Private Sub DirTb_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DirTb.KeyDown
         e.Handled = True
+        e.SuppressKeyPress = True
     End Sub
 
 End Class
