@@ -12,8 +12,7 @@ Public Class MainAutoRun
     ' Wait the given number of milliseconds
     Function WaitDoevents(ByVal Msec As Integer) As Integer
 
-        Dim simpletime As Date = Now
-        Dim TimeA As Date = simpletime.AddMilliseconds(Msec)
+        Dim TimeA As Date = Now.AddMilliseconds(Msec)
         Try
             While (TimeA > Now)
                 System.Windows.Forms.Application.DoEvents()
@@ -42,7 +41,6 @@ Public Class MainAutoRun
 
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
 
-        Dim Directory As String = ""
         Try
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\HWC\Registration", "DATADIR_CLIENT", DirTb.Text)
         Catch ex As Exception
@@ -53,7 +51,6 @@ Public Class MainAutoRun
     End Sub
 
     Private Sub NewDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewDir.Click
-        Dim old As String = DirTb.Text
         Me.FolderBrowserDialog1.SelectedPath = DirTb.Text
         Select Case Me.FolderBrowserDialog1.ShowDialog
             Case System.Windows.Forms.DialogResult.Cancel
@@ -84,8 +81,6 @@ Public Class MainAutoRun
 
         Dim tmpRegInfo As String = Nothing
         Dim DirectoryString As String = My.Application.Info.DirectoryPath
-        Dim pcPath As String = Environment.GetEnvironmentVariable("windir")
-        Dim systemDirectory As String = System.Environment.SystemDirectory
         My.Computer.FileSystem.CurrentDirectory = DirectoryString
         Dim Audio_TapiProc As Process = Nothing
         Dim proc As New ProcessStartInfo
