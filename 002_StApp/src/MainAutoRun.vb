@@ -40,10 +40,7 @@ Public Class MainAutoRun
     ''' exceptions and always returns 0.
     ''' </summary>
     Public Function WaitDoevents(ByVal Msec As Integer) As Integer
-        Dim StartTime As Date
-        Dim BreakTime As Date
-        StartTime = Now
-        BreakTime = StartTime.AddMilliseconds(Msec)
+        Dim BreakTime As Date = Now.AddMilliseconds(Msec)
 
         Try
             Do While Date.Compare(BreakTime, Now) > 0
@@ -410,9 +407,8 @@ Public Class MainAutoRun
 
         ' The ten files are joined in a fixed order with this 4-byte separator between them. A
         ' missing file adds zero bytes, so its position is still marked by its separators.
-        Dim tmpBytes() As Byte = {&HFF, &HFE, &HFF, &HFE}
         Dim ReadBytes() As Byte = Nothing
-        Dim Scheider As Byte() = tmpBytes
+        Dim Scheider As Byte() = {&HFF, &HFE, &HFF, &HFE}
 
         ReadBytes = ArrayMerge(ReadBytes, Index)
         ReadBytes = ArrayMerge(ReadBytes, Scheider)
@@ -882,7 +878,6 @@ RegString:
 
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
         Dim Param As String = ""
-        Dim p As New Process
 
         ' Nothing is written or installed until activation has succeeded.
         If SoftwareActivated = False Then
