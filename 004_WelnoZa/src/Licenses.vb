@@ -20,7 +20,7 @@ Public Class Licenses
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InfoOK.Click
+    Private Sub InfoOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InfoOK.Click
         Me.Close()
     End Sub
 

@@ -34,7 +34,7 @@ Public Class RestoreConfig
     ''' Shared by all nine boxes. On any Enabled change every disabled box is unchecked, so an item
     ''' missing from the backup cannot stay selected.
     ''' </summary>
-    Private Sub PolCheck_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LocatieCheck.EnabledChanged, UserCheck.EnabledChanged, PolCheck.EnabledChanged, CamCheck.EnabledChanged, LogCheck.EnabledChanged, IOCheck.EnabledChanged, ConfigCheck.EnabledChanged, ClientCheck.EnabledChanged, ClientGroupCheck.EnabledChanged
+    Private Sub Check_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LocatieCheck.EnabledChanged, UserCheck.EnabledChanged, PolCheck.EnabledChanged, CamCheck.EnabledChanged, LogCheck.EnabledChanged, IOCheck.EnabledChanged, ConfigCheck.EnabledChanged, ClientCheck.EnabledChanged, ClientGroupCheck.EnabledChanged
         If ConfigCheck.Enabled = False Then ConfigCheck.Checked = False
         If ClientCheck.Enabled = False Then ClientCheck.Checked = False
         If ClientGroupCheck.Enabled = False Then ClientGroupCheck.Checked = False
