@@ -9,9 +9,6 @@ Public Class ClientGroups
     Dim GroupNameChanged(8) As Boolean
     Dim GroupOldName(8) As String
     Dim StartFlag As Boolean = False, GroupChange As Boolean = False
-    Const PC1 = 2
-    Const PC2 = 3
-    Const PC3 = 4
     Private Sub ClientGroups_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim k, row As Integer
 
@@ -200,15 +197,13 @@ NextGroup:
     ' Converts byte array to string
     Shared Function ByteArrayToStr(ByVal dBytes() As Byte) As String
         Dim encoding As New System.Text.UTF8Encoding
-        Dim str As String = encoding.GetString(dBytes)
-        Return str
+        Return encoding.GetString(dBytes)
     End Function
 
     Sub SaveGroups()
-        Dim bytes() As Byte, txs As String = ""
+        Dim txs As String = ""
         Dim i, j As Integer
 
-        bytes = Nothing
         ' Writes 9 x 31 = 279 fields, group by group, joined by "~" with no trailing separator.
         ' Nothing is written as an empty field. A "~" in a name or station is dropped, here and in
         ' memory, so that it can't split a field.
@@ -221,7 +216,6 @@ NextGroup:
             Next j
         Next i
 
-        bytes = StrToByteArray(txs)
         My.Computer.FileSystem.WriteAllText(DataDir & "ClientGroups.dat", txs, False)
 
     End Sub

@@ -1,7 +1,3 @@
-Imports System.Security.Permissions
-Imports Microsoft.Win32
-
-
 Public Class DataDirectory
 
     Private Sub NewDir_Click(sender As System.Object, e As System.EventArgs) Handles NewDir.Click
@@ -14,14 +10,8 @@ Public Class DataDirectory
     End Sub
 
     Private Sub OKButton_Click(sender As System.Object, e As System.EventArgs) Handles OKButton.Click
-        Dim change = False
         ' Kept so DataDir can be restored if the registry write or the save fails.
         Dim oldDir = DataDir
-        Dim regDir As String = CStr(My.Computer.Registry.GetValue("HKEY_CLASSES_ROOT\HWC\Registration", "DATADIR", Nothing))
-        ' Check if path is still the same
-        If regDir <> DirTb.Text Then
-            change = True
-        End If
         ' try to set the path in the registry
         Try
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\HWC\Registration", "DATADIR", DirTb.Text)

@@ -390,10 +390,7 @@ Public Class Main
     End Sub
 
     Public Function WaitDoevents(ByVal Msec As Integer) As Integer
-        Dim StartTime As Date
-        Dim BreakTime As Date
-        StartTime = Now
-        BreakTime = StartTime.AddMilliseconds(Msec)
+        Dim BreakTime As Date = Now.AddMilliseconds(Msec)
 
         Try
             Do While Date.Compare(BreakTime, Now) > 0

@@ -30,11 +30,9 @@ Public Class SetAlarmPC
         Next RowNr
         For RowNr As Integer = 0 To PCSelectGrid.RowCount - 1
             If PCSelectGrid(1, RowNr).Value = "" Then
-                Dim ARow As DataGridViewBand = PCSelectGrid.Rows(RowNr)
-                ARow.Visible = False
+                PCSelectGrid.Rows(RowNr).Visible = False
             End If
         Next
-        Dim ActivePCnr As Integer = Main.InputNr.SelectedIndex
         ' An empty stored value splits into one empty entry, which never matches because every key
         ' contains "|".
         MemContentRow = Split(IOkaartBuffer(Main.IOGrid.CurrentCell.RowIndex, Val(Main.InputNr.Text), 20), Chr(254))

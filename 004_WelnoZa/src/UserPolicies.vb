@@ -99,7 +99,6 @@ Public Class UserPolicies
     Private Sub Radio_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioAdmin.CheckedChanged, RadioManager.CheckedChanged, RadioUser.CheckedChanged
 
         Dim ZoekVar As Integer = 0
-        Dim ZoekVar2 As Integer
 
         StartUpFlag = True
 
@@ -129,7 +128,6 @@ Public Class UserPolicies
 
             For i = 0 To PolicyGrid.RowCount - 1
 
-                ZoekVar2 = Val(UserArrays(i, 1))
                 ZoekVar = Val(UserArrays(i, 1)) And 4
                 If ZoekVar = 4 Then
                     PolicyGrid.Item("Active", i).Value = True

@@ -1,5 +1,4 @@
 Imports System.Collections
-Imports Dart.Sockets
 
 ''' <summary>
 ''' Globals shared by every form and the server code, with no locking of their own.
