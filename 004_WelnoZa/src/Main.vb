@@ -125,7 +125,7 @@ Public Class Main
             For i As Integer = 0 To UBound(UserArrays)
                 For j As Integer = 0 To 1
                     Input(Filefree, Tekst)
-                    UserArrays(i, j) = Replace(Decrypt(Tekst), Chr(129), Chr(34))
+                    UserArrays(i, j) = Replace(Decrypt(Tekst), Chr(129), ControlChars.Quote)
                 Next j
             Next i
             Input(Filefree, Tekst)

@@ -70,7 +70,7 @@ Public Class UserPolicies
             For j = 0 To 1
                 ' Write puts quotes around strings, so a raw quote in the text would split the
                 ' field when it is read back.
-                Plaintext = Replace(UserArrays(i, j), Chr(34), Chr(129))
+                Plaintext = Replace(UserArrays(i, j), ControlChars.Quote, Chr(129))
                 If Plaintext = Nothing Then Plaintext = ""
                 Plaintext = Main.Encrypt(Plaintext)
                 Write(Filefree, Plaintext)
@@ -194,7 +194,7 @@ Public Class UserPolicies
 
         Dim KeyAscii As Char = e.KeyChar
 
-        If KeyAscii = Chr(13) Then e.Handled = True
+        If KeyAscii = ControlChars.Cr Then e.Handled = True
         ' Control keys such as Backspace still get through. Enter was already swallowed above.
         If Char.IsDigit(KeyAscii) = False And Char.IsControl(KeyAscii) = False Then       'Numerieke invoeging alleen
             e.Handled = True
