@@ -47,6 +47,16 @@ Public Class DialogCloser
         End While
     End Sub
 
+    ''' <summary>Pastes the text as a user would, through the box's own right-click menu: Paste is clicked only when that menu offers it.</summary>
+    Public Shared Sub PasteFromMenu(box As TextBox, tekst As String)
+        Clipboard.SetText(tekst)
+        Dim menu = CType(GetType(TextBox).GetField("menu", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box), ContextMenu)
+        GetType(ContextMenu).GetMethod("OnPopup", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(menu, {EventArgs.Empty})
+        For Each item As MenuItem In menu.MenuItems
+            If item.Text = "&Paste" AndAlso item.Enabled Then item.PerformClick()
+        Next
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Ticker.Stop()
         Ticker.Dispose()

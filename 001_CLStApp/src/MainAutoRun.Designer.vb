@@ -74,6 +74,7 @@ Partial Class MainAutoRun
         Me.DirTb.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DirTb.Location = New System.Drawing.Point(12, 19)
         Me.DirTb.Name = "DirTb"
+        Me.DirTb.ReadOnly = True
         Me.DirTb.Size = New System.Drawing.Size(435, 22)
         Me.DirTb.TabIndex = 36
         Me.DirTb.WordWrap = False

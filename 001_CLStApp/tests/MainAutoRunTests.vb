@@ -31,6 +31,8 @@ Public Class MainAutoRunTests
         Using closer As New DialogCloser(), form As New MainAutoRun
             form.Show()
             form.DirTb.Text = "/data/intercom"
+            ' A path pasted through the box's menu does not get in.
+            DialogCloser.PasteFromMenu(form.DirTb, "/geen/map")
             form.OKButton.PerformClick()
         End Using
         Assert.Equal("/data/intercom", Registry.GetValue(Key, "DATADIR_CLIENT", Nothing))

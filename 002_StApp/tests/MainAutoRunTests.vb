@@ -123,6 +123,8 @@ Public Class MainAutoRunTests
         form.AutoStart.Checked = False
         form.DirTb.Text = dir
         form.Show()
+        ' A path pasted through the box's menu does not get in.
+        DialogCloser.PasteFromMenu(form.DirTb, "/geen/map")
         form.OKButton.PerformClick()
         Assert.Equal(dir, Registry.GetValue(Reg, "DATADIR", Nothing))
         Assert.Equal(Application.StartupPath & "\WelnoZa.exe", Registry.GetValue(Reg, "SERVICESDIR", Nothing))

@@ -99,11 +99,12 @@ Public Class ToolbarTests
         File.WriteAllText(Path.Combine(nieuw, "Users.dat"), "oud")
         Dim getypt As String = Nothing
         Using closer As New DialogCloser(Sub(f)
-                                             ' The folder can't be typed, only chosen.
+                                             ' The folder can't be typed or pasted, only chosen.
                                              Dim vak = CType(f, DataDirectory).DirTb
                                              Dim toets = GetType(TextBox).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
                                              toets.Invoke(vak, {Message.Create(vak.Handle, &H100, New IntPtr(Keys.X), IntPtr.Zero)})
                                              toets.Invoke(vak, {Message.Create(vak.Handle, &H102, New IntPtr(AscW("x"c)), IntPtr.Zero)})
+                                             DialogCloser.PasteFromMenu(vak, "/geen/map")
                                              getypt = vak.Text
                                              vak.Text = nieuw
                                              f.BeginInvoke(Sub() CType(f, DataDirectory).OKButton.PerformClick())
