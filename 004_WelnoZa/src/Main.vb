@@ -303,7 +303,7 @@ Public Class Main
     ''' marks and, unless OnlySave, logs the sync under the current user.
     ''' </summary>
     Public Sub MenustripSync_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenustripSync.Click
-        If sender Is MenustripSync AndAlso IsLocked(sender) Then Exit Sub
+        If sender Is MenustripSync AndAlso (CurrentUser = "" OrElse IsLocked(sender)) Then Exit Sub
         SaveGrid(DataGrid, "Index.dat")
         SaveGrid(PCConfig, "PCFile.dat")
         SaveGrid(IOGrid, "IOIndex.dat")

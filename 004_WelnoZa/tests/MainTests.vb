@@ -221,6 +221,12 @@ Public Class MainTests
         IOkaartBuffer(1, 3, 0) = "Brand"
         Assert.Equal(Drawing.Color.Orange, m.DataGrid(0, 2).Style.BackColor)
         Assert.True(m.MenustripSync.Enabled)
+        ' With nobody logged in it writes nothing; the edits stay marked for the next user.
+        m.MenuStripLogout.PerformClick()
+        m.MenustripSync.PerformClick()
+        Assert.False(File.Exists(Path.Combine(Dir, "Index.dat")))
+        Assert.Equal(Drawing.Color.Orange, m.DataGrid(0, 2).Style.BackColor)
+        LogIn("Admin", "")
         m.MenustripSync.PerformClick()
         Assert.False(m.MenustripSync.Enabled)
         Assert.Equal(Drawing.Color.Empty, m.DataGrid(0, 2).Style.BackColor)
