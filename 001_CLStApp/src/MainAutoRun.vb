@@ -62,7 +62,6 @@ Public Class MainAutoRun
 
     Private Sub DirTb_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DirTb.KeyDown
         e.Handled = True
-        e.SuppressKeyPress = True
     End Sub
 
     Private Sub MainAutoRun_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated

@@ -959,7 +959,6 @@ RegString:
 
     Private Sub DirTb_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DirTb.KeyDown
         e.Handled = True
-        e.SuppressKeyPress = True
     End Sub
 
 End Class

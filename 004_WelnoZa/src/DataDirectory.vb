@@ -56,7 +56,6 @@ Public Class DataDirectory
     End Sub
     Private Sub DirTb_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles DirTb.KeyDown
         e.Handled = True
-        e.SuppressKeyPress = True
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
